@@ -107,7 +107,7 @@ Public Class Login
         End If
 
         Try
-            GlobalVars.MachineASession = UniObjects.OpenSession(MachineATextBox.Text, PortNumber, UserATextBox.Text, PasswordATextBox.Text, AccountATextBox.Text, Serviceconnect)
+            GlobalVars.MachineASession = UniObjects.OpenSession(MachineATextBox.Text, PortNumber, Userconnect, PasswordATextBox.Text, AccountATextBox.Text, Serviceconnect)
         Catch ex As UniSessionException
             MsgBox("Connection Failed (UniSession Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             ' This extra hint is shown only for a UniData connection that fails with this specific
@@ -372,7 +372,7 @@ Public Class Login
     Private Sub LogoutAButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoutAButton.Click
 
         ' Cleanup needs ROCKET.BP open, so it only runs if this session opened it.
-        If GlobalVars.RocketBPFile.IsFileOpen = True Then
+        If GlobalVars.RocketBPFile IsNot Nothing AndAlso GlobalVars.RocketBPFile.IsFileOpen = True Then
             Cleanup()
         End If
         GlobalVars.RepToolUser = False

@@ -1,0 +1,50 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class DisclaimerDisplay
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.DisclaimerTextBox = New System.Windows.Forms.RichTextBox()
+        Me.SuspendLayout()
+        '
+        'DisclaimerTextBox
+        '
+        Me.DisclaimerTextBox.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DisclaimerTextBox.Location = New System.Drawing.Point(0, 0)
+        Me.DisclaimerTextBox.Name = "DisclaimerTextBox"
+        Me.DisclaimerTextBox.ReadOnly = True
+        Me.DisclaimerTextBox.Size = New System.Drawing.Size(584, 462)
+        Me.DisclaimerTextBox.TabIndex = 0
+        Me.DisclaimerTextBox.Text = ""
+        '
+        'DisclaimerDisplay
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(584, 462)
+        Me.Controls.Add(Me.DisclaimerTextBox)
+        Me.Name = "DisclaimerDisplay"
+        Me.Text = "Disclaimer"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents DisclaimerTextBox As System.Windows.Forms.RichTextBox
+End Class
