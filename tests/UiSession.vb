@@ -65,6 +65,7 @@ Public Class UiSession
         window.MachineATextBox.Text = "localhost"
         window.UserATextBox.Text = "tester"
         window.AccountATextBox.Text = Account
+        window.UniDataCheckBox.Checked = Not uniVerse
         window.UniVerseCheckBox.Checked = uniVerse
         Answer("Do you wish to create the Files", DialogResult.Yes)
         window.LoginAButton.PerformClick()
