@@ -76,7 +76,9 @@ Public Class UniFile
     End Function
 
     Public Function Read(ByVal recordId As String) As UniDynArray
-        Return New UniDynArray(Session, File.ReadAllText(RecordPath(recordId)).Replace(vbLf, ChrW(254)))
+        Dim text As String = File.ReadAllText(RecordPath(recordId))
+        If text.EndsWith(vbLf) Then text = text.Substring(0, text.Length - 1)
+        Return New UniDynArray(Session, text.Replace(vbLf, ChrW(254)))
     End Function
 
     Public Sub Write(ByVal recordId As String, ByVal record As String)
