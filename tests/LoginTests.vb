@@ -62,6 +62,7 @@ Public Class LoginTests
     <Fact>
     Public Sub DecliningCreateLeavesCreateFilesAndLogoutStillWorks()
         UiSession.Run(Sub(ui)
+                          GlobalVars.RocketBPFile = Nothing ' as at the program's start
                           ui.Answer("Do you wish to create the Files", DialogResult.No)
                           Dim window As Login = MyProject.Forms.Login
                           window.Show()
