@@ -102,12 +102,12 @@ Public Class UniSubroutine
                 Return "Performance monitoring started " & period(0) & ChrW(254) & "Performance monitoring stopped at " & period(1)
             Case "10"
                 Dim period() As String = PerfPeriod()
+                Dim lines As New List(Of String) From {"File,Start,Stop,Records"}
+                For Each subscribed As String In SubscribedFiles()
+                    Dim folder As String = AccountItem(subscribed)
+                    lines.Add(subscribed & "," & period(0) & "," & period(1) & "," & If(Directory.Exists(folder), Directory.GetFiles(folder).Length, 0))
+                Next
                 For Each csv As String In {"BufferUpdateData.CSV", "GroupLatencyData.CSV", "GroupPerfData.CSV", "ObjectUpdateData.CSV"}
-                    Dim lines As New List(Of String) From {"File,Start,Stop,Records"}
-                    For Each subscribed As String In SubscribedFiles()
-                        Dim folder As String = AccountItem(subscribed)
-                        lines.Add(subscribed & "," & period(0) & "," & period(1) & "," & If(Directory.Exists(folder), Directory.GetFiles(folder).Length, 0))
-                    Next
                     rocketBP.Write(csv, String.Join(ChrW(254), lines))
                 Next
             Case Else
