@@ -33,7 +33,8 @@ Public Class UniCommand
                     Session.CreateUniFile(words(1)).Read(words(2))
                     Session.CreateUniFile("VOC").Write(words(2), "C" & ChrW(254) & words(1) & ChrW(254) & words(2))
                 Case "SET.FILE"
-                    Dim account As String = Path.GetFullPath(words(1))
+                    ' An account named by the command sits beside this session's account folder.
+                    Dim account As String = Path.GetFullPath(Path.Combine(Session.AccountPath, "..", words(1)))
                     If Not Directory.Exists(Path.Combine(account, words(2))) Then Throw New IOException("No file " & words(2) & " in account " & words(1))
                     Session.CreateUniFile("VOC").Write(words(3), "Q" & ChrW(254) & account & ChrW(254) & words(2))
                 Case "COPYI"

@@ -42,17 +42,16 @@ Public Class InstallTests
     <Fact>
     Public Sub UniVerseInstallReadsUvSourcesAndCopiesPortStatus()
         UiSession.Run(Sub(ui)
-                          Dim workingFolder As String = Environment.CurrentDirectory
-                          Directory.CreateDirectory(Path.Combine(ui.Account, "UV", "VOC"))
-                          File.WriteAllText(Path.Combine(ui.Account, "UV", "VOC", "PORT.STATUS"), "V" & vbLf & "PORT.STATUS")
-                          Environment.CurrentDirectory = ui.Account
+                          Dim uvAccount As String = Path.Combine(ui.Account, "..", "UV")
+                          Directory.CreateDirectory(Path.Combine(uvAccount, "VOC"))
+                          File.WriteAllText(Path.Combine(uvAccount, "VOC", "PORT.STATUS"), "V" & vbLf & "PORT.STATUS")
                           Try
                               WithEmptySource("REPMON.MENU.3.UV", Sub()
                                                                      Dim window As Login = ui.LogIn(uniVerse:=True)
                                                                      window.InstallProgramsBtn.PerformClick()
                                                                  End Sub)
                           Finally
-                              Environment.CurrentDirectory = workingFolder
+                              Directory.Delete(uvAccount, True)
                           End Try
                           Assert.True(ui.Saw("No Object Code Produced"))
                           Assert.Null(ui.Record("VOC", "REPMON.MENU.3"))
