@@ -23,12 +23,14 @@ Public Class Parameters
                 MsgBox("REP.MON.PARAMS read from file REP.PARAMS failed (UniFile Exception)" & vbCrLf & "Error Number : " & ex.ErrorCode.ToString & vbCrLf _
                     & "Error Message : " & ex.Message, MsgBoxStyle.Critical)
                 Me.Close()
+                Exit Sub
             Else
                 ParamsRecord = New UniDynArray(MachineASession, "")
             End If
         Catch ex As Exception
             MsgBox("REP.MON.PARAMS read from file REP.PARAMS failed : " & ex.Message, MsgBoxStyle.Critical)
             Me.Close()
+            Exit Sub
         End Try
         PubSubFile.Text = ParamsRecord.Extract(1).ToString
         FromMachine.Text = ParamsRecord.Extract(2).ToString
@@ -70,14 +72,14 @@ Public Class Parameters
 
     Private Sub SleepRW_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SleepRW.TextChanged
         ' Valid and TestInt are shared by both period boxes. Only whole minutes from 1 to 240 are
-        ' kept; anything else clears the box.
+        ' kept; anything else clears the box, and a blank box is left as it is.
         Valid = Integer.TryParse(SleepRW.Text, TestInt)
         If Valid = True Then
             If TestInt < 1 Or TestInt > 240 Then
                 MsgBox("Sleep Value is between 1 and 240 minutes", MsgBoxStyle.Information)
                 SleepRW.Text = ""
             End If
-        Else
+        ElseIf SleepRW.Text <> "" Then
             MsgBox("Value is in whole minutes", MsgBoxStyle.Information)
             SleepRW.Text = ""
         End If
@@ -90,7 +92,7 @@ Public Class Parameters
                 MsgBox("Sleep Value is between 1 and 240 minutes", MsgBoxStyle.Information)
                 SleepST.Text = ""
             End If
-        Else
+        ElseIf SleepST.Text <> "" Then
             MsgBox("Value is in whole minutes", MsgBoxStyle.Information)
             SleepST.Text = ""
         End If
@@ -109,12 +111,14 @@ Public Class Parameters
                 MsgBox("REP.MON.PARAMS read from file REP.PARAMS failed (UniFile Exception)" & vbCrLf & "Error Number : " & ex.ErrorCode.ToString & vbCrLf _
                     & "Error Message : " & ex.Message, MsgBoxStyle.Critical)
                 Me.Close()
+                Exit Sub
             Else
                 ParamsRecord = New UniDynArray(MachineASession, "")
             End If
         Catch ex As Exception
             MsgBox("REP.MON.PARAMS read from file REP.PARAMS failed : " & ex.Message, MsgBoxStyle.Critical)
             Me.Close()
+            Exit Sub
         End Try
         PubSubFile.Text = ParamsRecord.Extract(1).ToString
         FromMachine.Text = ParamsRecord.Extract(2).ToString
@@ -238,12 +242,14 @@ Public Class Parameters
                     MsgBox("rwerrorlist read from file ROCKET.BP failed (UniFile Exception)" & vbCrLf & "Error Number : " & ex.ErrorCode.ToString & vbCrLf _
                         & "Error Message : " & ex.Message, MsgBoxStyle.Critical)
                     Me.Close()
+                    Exit Sub
                 Else
                     Rwerrorlist = New UniDynArray(MachineASession, "")
                 End If
             Catch ex As Exception
                 MsgBox("rwerrorlist read from file ROCKET.BP failed : " & ex.Message, MsgBoxStyle.Critical)
                 Me.Close()
+                Exit Sub
             End Try
             ' Field 1 reading "STOP" means a stop has already been requested, so the stop button
             ' is disabled to avoid a second request.
@@ -265,12 +271,14 @@ Public Class Parameters
                     MsgBox("repmonlist read from file ROCKET.BP failed (UniFile Exception)" & vbCrLf & "Error Number : " & ex.ErrorCode.ToString & vbCrLf _
                         & "Error Message : " & ex.Message, MsgBoxStyle.Critical)
                     Me.Close()
+                    Exit Sub
                 Else
                     repmonlist = New UniDynArray(MachineASession, "")
                 End If
             Catch ex As Exception
                 MsgBox("repmonlist read from file ROCKET.BP failed : " & ex.Message, MsgBoxStyle.Critical)
                 Me.Close()
+                Exit Sub
             End Try
             If repmonlist.Extract(1).ToString = "STOP" Then
                 RepStopStatusLbl.Text = "Stop has been set"
@@ -332,9 +340,13 @@ Public Class Parameters
 
     Private Sub RsStartMonBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RsStartMonBtn.Click
         ' These checks use the form's current fields, not the server record. The parameters are
-        ' written first so the monitor reads the values just checked.
+        ' written first so the monitor reads the values just checked; a failed write stops the
+        ' start.
         If SubStautsLbl.Text = "Subscribed File" And FromMachine.Text <> "" And FromSender.Text <> "" And SleepST.Text <> "" And EmailTo.Text <> "" Then
             UpdateParamsOnServer()
+            If WriteOkay = False Then
+                Exit Sub
+            End If
             ' Mode "5" starts the group status monitor. It requires SleepST, while the writer
             ' start requires SleepRW.
             RepMonUoSub.SetArg(0, "5")
@@ -365,6 +377,9 @@ Public Class Parameters
     Private Sub RwStartMonBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RwStartMonBtn.Click
         If SubStautsLbl.Text = "Subscribed File" And FromMachine.Text <> "" And FromSender.Text <> "" And SleepRW.Text <> "" And EmailTo.Text <> "" Then
             UpdateParamsOnServer()
+            If WriteOkay = False Then
+                Exit Sub
+            End If
             ' Mode "4" starts the writer monitor.
             RepMonUoSub.SetArg(0, "4")
             SubCallOkay = True

@@ -8,6 +8,11 @@ Public Class ParametersTests
         Return ui.OpenForm(Of Parameters)()
     End Function
 
+    ' A record held open by another process, so that reading or writing it fails.
+    Private Shared Function Lock(ByVal ui As UiSession, ByVal fileName As String, ByVal recordId As String) As FileStream
+        Return New FileStream(Path.Combine(ui.Account, fileName, recordId), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.None)
+    End Function
+
     Private Shared Sub FillRequired(ByVal window As Parameters)
         window.PubSubFile.Text = "CUSTOMERS"
         window.SleepRW.Text = "15"
@@ -88,7 +93,7 @@ Public Class ParametersTests
     End Sub
 
     <Fact>
-    Public Sub StartIsRefusedWithARequiredFieldEmpty()
+    Public Sub StartIsRefusedWithARequiredFieldEmptyOrTheWriteFailing()
         UiSession.Run(Sub(ui)
                           Dim window As Parameters = OpenParameters(ui)
                           FillRequired(window)
@@ -97,6 +102,45 @@ Public Class ParametersTests
                           window.RwStartMonBtn.PerformClick()
                           Assert.True(ui.Saw("Not all of the required Parameters are set on the Server"))
                           Assert.Equal("Monitor Not Running", window.RwRunStatusLbl.Text)
+                          window.EmailTo.Text = "ops@example.com"
+                          Using Lock(ui, "REP.PARAMS", "REP.MON.PARAMS")
+                              window.RwStartMonBtn.PerformClick()
+                          End Using
+                          Assert.True(ui.Saw("REP.MON.PARAMS write to file REP.PARAMS failed"))
+                          Assert.False(ui.Saw("Request to Start"))
+                          Assert.Equal("Monitor Not Running", window.RwRunStatusLbl.Text)
+                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AFailedReadClosesTheWindow()
+        UiSession.Run(Sub(ui)
+                          Dim window As Parameters = OpenParameters(ui)
+                          FillRequired(window)
+                          window.CommitButton.PerformClick()
+                          window.RwStartMonBtn.PerformClick()
+                          window.RsStartMonBtn.PerformClick()
+                          ' Each list is locked once its monitor shows as running, just before it is read.
+                          For Each list As String In {"rwerrorlist", "repmonlist"}
+                              Dim status As Label = If(list = "rwerrorlist", window.RwRunStatusLbl, window.RepRunStatusLbl)
+                              Dim held As FileStream = Nothing
+                              AddHandler status.TextChanged, Sub() If status.Text = "Monitor Running" And held Is Nothing Then held = Lock(ui, "ROCKET.BP", list)
+                              Try
+                                  window.CommitButton.PerformClick()
+                              Finally
+                                  held?.Dispose()
+                              End Try
+                              Assert.True(ui.Saw(list & " read from file ROCKET.BP failed"))
+                              Assert.DoesNotContain(Application.OpenForms.OfType(Of Parameters)(), Function(f) Not f.IsDisposed)
+                              ui.OpenForm(Of Login)().ParamButton.PerformClick()
+                              window = ui.OpenForm(Of Parameters)()
+                          Next
+                          window.Close()
+                          Using Lock(ui, "REP.PARAMS", "REP.MON.PARAMS")
+                              ui.OpenForm(Of Login)().ParamButton.PerformClick()
+                          End Using
+                          Assert.True(ui.Saw("REP.MON.PARAMS read from file REP.PARAMS failed"))
+                          Assert.DoesNotContain(Application.OpenForms.OfType(Of Parameters)(), Function(f) Not f.IsDisposed)
                       End Sub)
     End Sub
 

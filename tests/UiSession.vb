@@ -20,6 +20,8 @@ Public Class UiSession
                                      Dim timer As New System.Windows.Forms.Timer With {.Interval = 20}
                                      AddHandler timer.Tick, AddressOf ui.AnswerBoxes
                                      timer.Start()
+                                     ' Mono hands an error raised in a form's Load here, not to the caller of Show.
+                                     AddHandler System.Windows.Forms.Application.ThreadException, Sub(sender, e) failure = ExceptionDispatchInfo.Capture(e.Exception)
                                      Try
                                          body(ui)
                                      Catch ex As Exception
@@ -53,8 +55,9 @@ Public Class UiSession
         Return Messages.Any(Function(m) m.Contains(textPart))
     End Function
 
+    ' Mono keeps a form closed during its own Load in OpenForms, disposed.
     Public Function OpenForm(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Single()
+        Return Application.OpenForms.OfType(Of T)().Single(Function(f) Not f.IsDisposed)
     End Function
 
     ' The Login window as the program starts it, logged in to this account; a missing REP.PARAMS
