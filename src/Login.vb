@@ -124,6 +124,7 @@ Public Class Login
         If GlobalVars.MachineASession Is Nothing Then
         ElseIf GlobalVars.MachineASession.IsActive = True Then
             ECLcmd = GlobalVars.MachineASession.CreateUniCommand ' Setup a command object
+            CleanUpDone = False
 
             MachineATextBox.Enabled = False
             UserATextBox.Enabled = False
@@ -305,8 +306,7 @@ Public Class Login
         Dim I As Integer
 
         ' The flag is set before any work, so a second call returns at once even if this run stops
-        ' part way. Nothing in this class clears it, so cleanup runs at most once per form
-        ' instance. This includes the logout that follows an install.
+        ' part way. Each login clears it, so cleanup runs at most once per session.
         If CleanUpDone Then Exit Sub
         CleanUpDone = True
 
@@ -686,8 +686,7 @@ Public Class Login
         Check_Prog_Revision()
         ProgressBar2.Value = 20
         ' Logging out and back in reopens the files and reruns the write probes and the REPMON.UO
-        ' permission check with the new programs. The Cleanup flag is already set, so this logout
-        ' skips cleanup.
+        ' permission check with the new programs.
         LogoutAButton.PerformClick()
         ProgressLabel.Text = ""
         ProgressBar2.Visible = False
@@ -710,7 +709,13 @@ Public Class Login
         End If
 
         SourceFileLine = 0
-        Dim objReader As New System.IO.StreamReader(ProgramSourceFile)
+        Dim objReader As System.IO.StreamReader
+        Try
+            objReader = New System.IO.StreamReader(ProgramSourceFile)
+        Catch x As Exception
+            MsgBox("Error on Reading " + ProgramSourceFile + " " + x.Message, MsgBoxStyle.OkOnly)
+            Exit Sub
+        End Try
         Dim ReadFileOkay As Boolean = True
 
         WriteOkay = True
@@ -835,10 +840,10 @@ Public Class Login
             Else
                 InstallProgramsBtn.Text = "ReInstall Programs"
             End If
-            ' Performance is enabled only when the major part is at least "1" and the minor part
-            ' at least "4". Each part is compared as a string.
-            Findver = ServerVersion.Split(".")
-            If Findver(0).ToString >= "1" And Findver(1).ToString >= "4" Then
+            ' Performance is enabled only from version 1.4 on. Each part is compared as a number,
+            ' and a version without a minor part counts as minor 0.
+            Findver = (ServerVersion + ".0").Split(".")
+            If Val(Findver(0)) > 1 Or (Val(Findver(0)) = 1 And Val(Findver(1)) >= 4) Then
                 PerfButton.Enabled = True
             Else
                 PerfButton.Enabled = False

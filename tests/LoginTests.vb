@@ -123,6 +123,19 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub PerformanceNeedsServerLevelOnePointFourOrLater()
+        UiSession.Run(Sub(ui)
+                          Dim window As Login = ui.LogIn()
+                          For Each level As String In {"2.0", "1.10", "2", "1.3"}
+                              ui.WriteRecord("REP.PARAMS", "PROGLEVEL", level)
+                              window.LogoutAButton.PerformClick()
+                              window.LoginAButton.PerformClick()
+                              Assert.Equal(level <> "1.3", window.PerfButton.Enabled)
+                          Next
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HelpAboutAndDisclaimerOpenWithTheirText()
         UiSession.Run(Sub(ui)
                           Dim window As Login = MyProject.Forms.Login
