@@ -109,11 +109,11 @@ Public Class Login
         Try
             GlobalVars.MachineASession = UniObjects.OpenSession(MachineATextBox.Text, PortNumber, Userconnect, PasswordATextBox.Text, AccountATextBox.Text, Serviceconnect)
         Catch ex As UniSessionException
-            MsgBox("Connection Failed (UniSession Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("Connection Failed (UniSession Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             ' This extra hint is shown only for a UniData connection that fails with this specific
             ' error code. Any other failure gets just the generic message above.
             If Serviceconnect = "udcs" And ex.ErrorCode.ToString = "39204" Then
-                MsgBox("Check that you have write permissions to the VOC" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Or the VOC_READONLY environment variable has been set", MsgBoxStyle.Information)
+                MsgBox("Check that you have write permissions to the VOC" + vbCrLf + "Or the VOC_READONLY environment variable has been set", MsgBoxStyle.Information)
             End If
             Exit Sub
         Catch ex As Exception
@@ -151,7 +151,7 @@ Public Class Login
                     GlobalVars.RepParamsFile = GlobalVars.MachineASession.CreateUniFile("REP.PARAMS")
                 Catch ex As UniFileException
                     If I = 2 Then
-                        MsgBox("REP.PARAMS file open failed (UniFile Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                        MsgBox("REP.PARAMS file open failed (UniFile Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                     End If
                     OpenOkay = False
                 Catch ex As Exception
@@ -164,7 +164,7 @@ Public Class Login
                     GlobalVars.RocketBPFile = GlobalVars.MachineASession.CreateUniFile("ROCKET.BP")
                 Catch ex As UniFileException
                     If I = 2 Then
-                        MsgBox("ROCKET.BP file open failed (UniFile Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                        MsgBox("ROCKET.BP file open failed (UniFile Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                     End If
                     OpenOkay = False
                 Catch ex As Exception
@@ -179,7 +179,7 @@ Public Class Login
                     If UniDataCheckBox.Checked Then
                         MsgResponse = MsgBox("REP.PARAMS / ROCKET.BP could not be opened, Do you wish to create the Files", MsgBoxStyle.YesNo)
                     Else
-                        MsgResponse = MsgBox("REP.PARAMS / ROCKET.BP could not be opened, Do you wish to create the Files" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "(NOTE Account Flavour should be IDEAL to allow file creation to work)", MsgBoxStyle.YesNo)
+                        MsgResponse = MsgBox("REP.PARAMS / ROCKET.BP could not be opened, Do you wish to create the Files" + vbCrLf + "(NOTE Account Flavour should be IDEAL to allow file creation to work)", MsgBoxStyle.YesNo)
                     End If
                     If MsgResponse = MsgBoxResult.Yes Then
                         CreateFiles()
@@ -202,7 +202,7 @@ Public Class Login
                     GlobalVars.WriteAllowedtoParamsFile = False
                 End Try
                 If GlobalVars.WriteAllowedtoParamsFile = False Then
-                    MsgBox("You do not have write permissions to REP.PARAMS" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + "Some options will not be available", MsgBoxStyle.Exclamation)
+                    MsgBox("You do not have write permissions to REP.PARAMS" + vbCrLf + "Some options will not be available", MsgBoxStyle.Exclamation)
                 End If
 
                 ' Install stays disabled unless ROCKET.BP is writable. The VOC probe below can
@@ -218,7 +218,7 @@ Public Class Login
                 If GlobalVars.WriteAllowedtoBPFile = True Then
                     InstallProgramsBtn.Enabled = True
                 Else
-                    MsgBox("You do not have write permissions to ROCKET.BP" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + "Some options will not be available", MsgBoxStyle.Exclamation)
+                    MsgBox("You do not have write permissions to ROCKET.BP" + vbCrLf + "Some options will not be available", MsgBoxStyle.Exclamation)
                     InstallProgramsBtn.Enabled = False
                 End If
 
@@ -239,7 +239,7 @@ Public Class Login
             Try
                 GlobalVars.VOCFile = GlobalVars.MachineASession.CreateUniFile("VOC")
             Catch ex As UniFileException
-                MsgBox("VOC file open failed (UniFile Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                MsgBox("VOC file open failed (UniFile Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                 VocOpenOkay = False
             Catch ex As Exception
                 MsgBox("VOC file open failed : " + ex.Message, MsgBoxStyle.Critical)
@@ -255,7 +255,7 @@ Public Class Login
                     GlobalVars.WriteAllowedtoVOCFile = False
                 End Try
                 If GlobalVars.WriteAllowedtoVOCFile = False Then
-                    MsgBox("You do not have write permissions to the VOC" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + "Some options will not be available", MsgBoxStyle.Exclamation)
+                    MsgBox("You do not have write permissions to the VOC" + vbCrLf + "Some options will not be available", MsgBoxStyle.Exclamation)
                     InstallProgramsBtn.Enabled = False
                 End If
             End If
@@ -273,7 +273,7 @@ Public Class Login
                 Try
                     RepMonUoSub.Call()
                 Catch ex As UniSubroutineException
-                    MsgBox("Subroutine REPMON.UO Call Failed (UniSubroutine Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                    MsgBox("Subroutine REPMON.UO Call Failed (UniSubroutine Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                     SubCall2Okay = False
                 Catch ex As Exception
                     MsgBox("Subroutine REPMON.UO Call Failed : " + ex.Message, MsgBoxStyle.Critical)
@@ -444,7 +444,7 @@ Public Class Login
         Try
             ECLcmd.Execute()
         Catch ex As UniCommandException
-            MsgBox("CREATE.FILE ROCKET.BP failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("CREATE.FILE ROCKET.BP failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             Succ = False
         Catch ex As Exception
             MsgBox("CREATE.FILE ROCKET.BP failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -463,7 +463,7 @@ Public Class Login
         Try
             ECLcmd.Execute()
         Catch ex As UniCommandException
-            MsgBox("CREATE.FILE REP.PARAMS failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("CREATE.FILE REP.PARAMS failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             Succ = False
         Catch ex As Exception
             MsgBox("CREATE.FILE REP.PARAMS failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -481,7 +481,7 @@ Public Class Login
         Try
             GlobalVars.RepParamsFile = GlobalVars.MachineASession.CreateUniFile("REP.PARAMS")
         Catch ex As UniFileException
-            MsgBox("REP.PARAMS file open failed (UniFile Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("REP.PARAMS file open failed (UniFile Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             OpenOkay = False
         Catch ex As Exception
             MsgBox("REP.PARAMS file open failed : " + ex.Message, MsgBoxStyle.Critical)
@@ -490,7 +490,7 @@ Public Class Login
         Try
             GlobalVars.RocketBPFile = GlobalVars.MachineASession.CreateUniFile("ROCKET.BP")
         Catch ex As UniFileException
-            MsgBox("ROCKET.BP file open failed (UniFile Exception)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("ROCKET.BP file open failed (UniFile Exception)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             OpenOkay = False
         Catch ex As Exception
             MsgBox("ROCKET.BP file open failed : " + ex.Message, MsgBoxStyle.Critical)
@@ -638,7 +638,7 @@ Public Class Login
             Try
                 ECLcmd.Execute()
             Catch ex As UniCommandException
-                MsgBox("SET.FILE UV VOC +QFRCK+ failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                MsgBox("SET.FILE UV VOC +QFRCK+ failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                 ECLCommandOkay = False
             Catch ex As Exception
                 MsgBox("SET.FILE UV VOC +QFRCK+ failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -652,7 +652,7 @@ Public Class Login
             Try
                 ECLcmd.Execute()
             Catch ex As UniCommandException
-                MsgBox("COPYI failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                MsgBox("COPYI failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                 ECLCommandOkay = False
             Catch ex As Exception
                 MsgBox("COPYI failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -665,7 +665,7 @@ Public Class Login
             Try
                 ECLcmd.Execute()
             Catch ex As UniCommandException
-                MsgBox("DELETE VOC +QFRCK+ failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                MsgBox("DELETE VOC +QFRCK+ failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                 ECLCommandOkay = False
             Catch ex As Exception
                 MsgBox("DELETE VOC +QFRCK+ failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -679,7 +679,7 @@ Public Class Login
         Try
             GlobalVars.RepParamsFile.Write("PROGLEVEL", GlobalVars.ProgramRev)
         Catch ex As UniFileException
-            MsgBox("Write of PROGLEVEL to REP.PARAMS failed (UniFileException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("Write of PROGLEVEL to REP.PARAMS failed (UniFileException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
         Catch ex As Exception
             MsgBox("Write of PROGLEVEL to REP.PARAMS failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
         End Try
@@ -745,7 +745,7 @@ Public Class Login
         Try
             GlobalVars.RocketBPFile.Write(ProgramFile, FileDynARRAY)
         Catch ex As UniFileException
-            MsgBox("Error on Writing ROCKET.BP " + ProgramFile + " (UniFileException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+            MsgBox("Error on Writing ROCKET.BP " + ProgramFile + " (UniFileException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
             WriteOkay = False
         Catch ex As Exception
             MsgBox("Error on Writing ROCKET.BP " + ProgramFile + " (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -762,7 +762,7 @@ Public Class Login
             Try
                 ECLcmd.Execute()
             Catch ex As UniCommandException
-                MsgBox("BASIC ROCKET.BP " + ProgramFile + " failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                MsgBox("BASIC ROCKET.BP " + ProgramFile + " failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                 err = False
             Catch ex As Exception
                 MsgBox("BASIC ROCKET.BP " + ProgramFile + " failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -798,7 +798,7 @@ Public Class Login
                 Try
                     ECLcmd.Execute()
                 Catch ex As UniCommandException
-                    MsgBox("CATALOG ROCKET.BP " + ProgramFile + " failed (UniCommandException)" + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Number : " + ex.ErrorCode.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
+                    MsgBox("CATALOG ROCKET.BP " + ProgramFile + " failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
                     err2 = False
                 Catch ex As Exception
                     MsgBox("CATALOG ROCKET.BP " + ProgramFile + " failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
@@ -871,27 +871,27 @@ Public Class Login
 
     Private Sub RepVersionsBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepVersionsBtn.Click
         Dim Msg As String = Nothing
-        Msg = "Client Version " + Application.ProductVersion.ToString + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Master Software / Script Version " + GlobalVars.ProgramRev
+        Msg = "Client Version " + Application.ProductVersion.ToString + vbCrLf + "Master Software / Script Version " + GlobalVars.ProgramRev
         ' The server state is inferred from which buttons are enabled: Install enabled means
         ' connected with ROCKET.BP writable, Create Files means the files are missing, and Login
         ' enabled means no session.
         If InstallProgramsBtn.Enabled = True Then
             If ServerVersion = "" Then
-                Msg = Msg + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Software Not Installed On Server"
+                Msg = Msg + vbCrLf + "Software Not Installed On Server"
             Else
-                Msg = Msg + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Software Version Installed On Server " + ServerVersion
+                Msg = Msg + vbCrLf + "Software Version Installed On Server " + ServerVersion
             End If
         Else
             If CreateFilesBtn.Enabled = True Then
-                Msg = Msg + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Software Not Installed On Server"
+                Msg = Msg + vbCrLf + "Software Not Installed On Server"
             Else
                 If LoginAButton.Enabled = True Then
-                    Msg = Msg + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Cannot Report Server Version As Not Connected"
+                    Msg = Msg + vbCrLf + "Cannot Report Server Version As Not Connected"
                 Else
                     If ServerVersion = "" Then
-                        Msg = Msg + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Cannot Report Server Version Unexpected Error"
+                        Msg = Msg + vbCrLf + "Cannot Report Server Version Unexpected Error"
                     Else
-                        Msg = Msg + (Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10)) + "Software Version Installed On Server " + ServerVersion
+                        Msg = Msg + vbCrLf + "Software Version Installed On Server " + ServerVersion
                     End If
                 End If
             End If
