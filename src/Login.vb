@@ -771,7 +771,7 @@ Public Class Login
 
             ' A failed compile does not always raise an exception, so the response text is also
             ' searched for each flavour's failure phrase. A match blocks the catalog step.
-            Response = Trim(ECLcmd.Response.ToString())
+            Response = Trim(ECLcmd.Response)
 
             If UniDataCheckBox.Checked Then
                 If InStr(1, Response, "compilation failed") Then
@@ -871,7 +871,7 @@ Public Class Login
 
     Private Sub RepVersionsBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RepVersionsBtn.Click
         Dim Msg As String = Nothing
-        Msg = "Client Version " + Application.ProductVersion.ToString + vbCrLf + "Master Software / Script Version " + GlobalVars.ProgramRev
+        Msg = "Client Version " + Application.ProductVersion + vbCrLf + "Master Software / Script Version " + GlobalVars.ProgramRev
         ' The server state is inferred from which buttons are enabled: Install enabled means
         ' connected with ROCKET.BP writable, Create Files means the files are missing, and Login
         ' enabled means no session.

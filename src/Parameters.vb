@@ -130,7 +130,7 @@ Public Class Parameters
         ' These defaults only fill the form. They reach the server only when UpdateParamsOnServer
         ' runs.
         If FromMachine.Text = "" Then
-            FromMachine.Text = MachineASession.HostName.ToString
+            FromMachine.Text = MachineASession.HostName
         End If
         If FromSender.Text = "" Then
             FromSender.Text = "Administrator"
