@@ -22,11 +22,11 @@ Partial Class Performance
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
-        Me.Button4 = New System.Windows.Forms.Button()
-        Me.Button5 = New System.Windows.Forms.Button()
+        Me.StartMonBtn = New System.Windows.Forms.Button()
+        Me.StopMonBtn = New System.Windows.Forms.Button()
+        Me.StatusArrayBtn = New System.Windows.Forms.Button()
+        Me.GatherResultsBtn = New System.Windows.Forms.Button()
+        Me.ExitBtn = New System.Windows.Forms.Button()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -35,50 +35,50 @@ Partial Class Performance
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Button1
+        'StartMonBtn
         '
-        Me.Button1.Location = New System.Drawing.Point(29, 36)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(220, 23)
-        Me.Button1.TabIndex = 0
-        Me.Button1.Text = "Start Performance Monitoring"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.StartMonBtn.Location = New System.Drawing.Point(29, 36)
+        Me.StartMonBtn.Name = "StartMonBtn"
+        Me.StartMonBtn.Size = New System.Drawing.Size(220, 23)
+        Me.StartMonBtn.TabIndex = 0
+        Me.StartMonBtn.Text = "Start Performance Monitoring"
+        Me.StartMonBtn.UseVisualStyleBackColor = True
         '
-        'Button2
+        'StopMonBtn
         '
-        Me.Button2.Location = New System.Drawing.Point(29, 76)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(220, 23)
-        Me.Button2.TabIndex = 1
-        Me.Button2.Text = "Stop Performance Monitoring"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.StopMonBtn.Location = New System.Drawing.Point(29, 76)
+        Me.StopMonBtn.Name = "StopMonBtn"
+        Me.StopMonBtn.Size = New System.Drawing.Size(220, 23)
+        Me.StopMonBtn.TabIndex = 1
+        Me.StopMonBtn.Text = "Stop Performance Monitoring"
+        Me.StopMonBtn.UseVisualStyleBackColor = True
         '
-        'Button3
+        'StatusArrayBtn
         '
-        Me.Button3.Location = New System.Drawing.Point(29, 115)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(220, 23)
-        Me.Button3.TabIndex = 2
-        Me.Button3.Text = "Show Status Array"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.StatusArrayBtn.Location = New System.Drawing.Point(29, 115)
+        Me.StatusArrayBtn.Name = "StatusArrayBtn"
+        Me.StatusArrayBtn.Size = New System.Drawing.Size(220, 23)
+        Me.StatusArrayBtn.TabIndex = 2
+        Me.StatusArrayBtn.Text = "Show Status Array"
+        Me.StatusArrayBtn.UseVisualStyleBackColor = True
         '
-        'Button4
+        'GatherResultsBtn
         '
-        Me.Button4.Location = New System.Drawing.Point(29, 153)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(220, 23)
-        Me.Button4.TabIndex = 3
-        Me.Button4.Text = "Gather Performance Results"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.GatherResultsBtn.Location = New System.Drawing.Point(29, 153)
+        Me.GatherResultsBtn.Name = "GatherResultsBtn"
+        Me.GatherResultsBtn.Size = New System.Drawing.Size(220, 23)
+        Me.GatherResultsBtn.TabIndex = 3
+        Me.GatherResultsBtn.Text = "Gather Performance Results"
+        Me.GatherResultsBtn.UseVisualStyleBackColor = True
         '
-        'Button5
+        'ExitBtn
         '
-        Me.Button5.Location = New System.Drawing.Point(29, 218)
-        Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(75, 23)
-        Me.Button5.TabIndex = 4
-        Me.Button5.Text = "Exit"
-        Me.Button5.UseVisualStyleBackColor = True
+        Me.ExitBtn.Location = New System.Drawing.Point(29, 218)
+        Me.ExitBtn.Name = "ExitBtn"
+        Me.ExitBtn.Size = New System.Drawing.Size(75, 23)
+        Me.ExitBtn.TabIndex = 4
+        Me.ExitBtn.Text = "Exit"
+        Me.ExitBtn.UseVisualStyleBackColor = True
         '
         'MenuStrip1
         '
@@ -125,11 +125,11 @@ Partial Class Performance
         Me.ClientSize = New System.Drawing.Size(287, 278)
         Me.Controls.Add(Me.StatusLabel)
         Me.Controls.Add(Me.MenuStrip1)
-        Me.Controls.Add(Me.Button5)
-        Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.ExitBtn)
+        Me.Controls.Add(Me.GatherResultsBtn)
+        Me.Controls.Add(Me.StatusArrayBtn)
+        Me.Controls.Add(Me.StopMonBtn)
+        Me.Controls.Add(Me.StartMonBtn)
         Me.Name = "Performance"
         Me.Text = "Performance"
         Me.MenuStrip1.ResumeLayout(False)
@@ -138,11 +138,11 @@ Partial Class Performance
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents StartMonBtn As System.Windows.Forms.Button
+    Friend WithEvents StopMonBtn As System.Windows.Forms.Button
+    Friend WithEvents StatusArrayBtn As System.Windows.Forms.Button
+    Friend WithEvents GatherResultsBtn As System.Windows.Forms.Button
+    Friend WithEvents ExitBtn As System.Windows.Forms.Button
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -6,11 +6,11 @@ Public Class Performance
     Public OldStatus As String = Nothing
     Public RepMonUoReturn As UniDynArray = Nothing
     ''' <summary>
-    ''' True only while Button4_Click triggers Button2.
+    ''' True only while GatherResultsBtn_Click triggers StopMonBtn.
     ''' </summary>
     Public StopConf As Boolean = False
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+    Private Sub ExitBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitBtn.Click
         Close()
     End Sub
 
@@ -40,23 +40,23 @@ Public Class Performance
         End If
         ' The four server buttons are enabled only when all three permission checks pass.
         If RepToolUser = True And WriteAllowedtoBPFile = True And WriteAllowedtoVOCFile = True Then
-            Button1.Enabled = True
-            Button2.Enabled = True
-            Button3.Enabled = True
-            Button4.Enabled = True
+            StartMonBtn.Enabled = True
+            StopMonBtn.Enabled = True
+            StatusArrayBtn.Enabled = True
+            GatherResultsBtn.Enabled = True
         Else
-            Button1.Enabled = False
-            Button2.Enabled = False
-            Button3.Enabled = False
-            Button4.Enabled = False
+            StartMonBtn.Enabled = False
+            StopMonBtn.Enabled = False
+            StatusArrayBtn.Enabled = False
+            GatherResultsBtn.Enabled = False
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub StartMonBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartMonBtn.Click
         RepMonUoSub.SetArg(0, "7")
         ' Disabled during the call to block a second click. Every exit path re-enables it at the
         ' end of the handler.
-        Button1.Enabled = False
+        StartMonBtn.Enabled = False
         StatusLabel.Text = "Starting Monitoring"
         ' The call blocks the UI thread, so without Refresh the new text would not paint until
         ' after the call returns.
@@ -83,10 +83,10 @@ Public Class Performance
         If MachineASession.LastServerError <> "" Then
             MsgBox("LastServerError Message was " + MachineASession.LastServerError, MsgBoxStyle.Information)
         End If
-        Button1.Enabled = True
+        StartMonBtn.Enabled = True
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub StopMonBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopMonBtn.Click
         If StopConf = False Then
             Dim Resp As Integer = MessageBox.Show("Confirm Monitoring Will Be Stopped", "Stop Monitoring", MessageBoxButtons.YesNoCancel)
             If Resp = vbCancel Then
@@ -98,7 +98,7 @@ Public Class Performance
             End If
         End If
         RepMonUoSub.SetArg(0, "8")
-        Button2.Enabled = False
+        StopMonBtn.Enabled = False
         StatusLabel.Text = "Stopping Monitoring"
         StatusLabel.Refresh()
         ProgramRun = True
@@ -120,10 +120,10 @@ Public Class Performance
         If MachineASession.LastServerError <> "" Then
             MsgBox("LastServerError Message was " + MachineASession.LastServerError, MsgBoxStyle.Information)
         End If
-        Button2.Enabled = True
+        StopMonBtn.Enabled = True
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub GatherResultsBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GatherResultsBtn.Click
         Dim ResponseString As String = "Performance Monitoring needs to be stopped to gather the Statistics"
         ResponseString = ResponseString & vbCrLf & "If the monitoring period has already been stopped or finished then press Yes"
         ResponseString = ResponseString & vbCrLf & "If a longer period is required press No or Cancel"
@@ -134,16 +134,16 @@ Public Class Performance
         If Resp = vbNo Then
             Exit Sub
         End If
-        ' StopConf makes Button2_Click skip its own Yes/No/Cancel prompt, since the user already
+        ' StopConf makes StopMonBtn_Click skip its own Yes/No/Cancel prompt, since the user already
         ' confirmed here. PerformClick runs that handler to the end before the next line, so
         ' resetting StopConf straight after keeps later manual Stop clicks confirmed.
         StopConf = True
-        Button2.PerformClick()
+        StopMonBtn.PerformClick()
         StopConf = False
         ' Set only after the stop call returns, because that call also used argument 0 ("8") of
         ' the same subroutine object.
         RepMonUoSub.SetArg(0, "10")
-        Button4.Enabled = False
+        GatherResultsBtn.Enabled = False
         ' Saved after the stop, so the label goes back to the stop result ("Monitoring Stopped" or
         ' "Monitoring Stop Failed") once gathering ends.
         OldStatus = StatusLabel.Text
@@ -166,15 +166,15 @@ Public Class Performance
         If MachineASession.LastServerError <> "" Then
             MsgBox("LastServerError Message was " + MachineASession.LastServerError, MsgBoxStyle.Information)
         End If
-        Button4.Enabled = True
+        GatherResultsBtn.Enabled = True
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub StatusArrayBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusArrayBtn.Click
         RepMonUoSub.SetArg(0, "9")
         Dim IdxCount As Integer
         Dim Idx As Integer
         Dim DisplayString As String = Nothing
-        Button3.Enabled = False
+        StatusArrayBtn.Enabled = False
         OldStatus = StatusLabel.Text
         StatusLabel.Text = "Getting Status"
         StatusLabel.Refresh()
@@ -209,6 +209,6 @@ Public Class Performance
         If MachineASession.LastServerError <> "" Then
             MsgBox("LastServerError Message was " + MachineASession.LastServerError, MsgBoxStyle.Information)
         End If
-        Button3.Enabled = True
+        StatusArrayBtn.Enabled = True
     End Sub
 End Class

@@ -7,7 +7,7 @@ Public Class PerformanceTests
     End Function
 
     Private Shared Function Status(ByVal ui As UiSession, ByVal window As Performance) As String
-        window.Button3.PerformClick()
+        window.StatusArrayBtn.PerformClick()
         Return ui.OpenForm(Of AppHelp)().HelpTextBox.Text
     End Function
 
@@ -15,7 +15,7 @@ Public Class PerformanceTests
     Public Sub StartThenStatusShowsMonitoringRunning()
         UiSession.Run(Sub(ui)
                           Dim window As Performance = OpenPerformance(ui)
-                          window.Button1.PerformClick()
+                          window.StartMonBtn.PerformClick()
                           Assert.True(ui.Saw("Performance Monitoring Started on Server"))
                           Assert.Equal("Monitoring Started", window.StatusLabel.Text)
                           Assert.Contains("running since", Status(ui, window))
@@ -26,9 +26,9 @@ Public Class PerformanceTests
     Public Sub StopAsksAndNoLeavesMonitoringRunning()
         UiSession.Run(Sub(ui)
                           Dim window As Performance = OpenPerformance(ui)
-                          window.Button1.PerformClick()
+                          window.StartMonBtn.PerformClick()
                           ui.Answer("Confirm Monitoring Will Be Stopped", DialogResult.No)
-                          window.Button2.PerformClick()
+                          window.StopMonBtn.PerformClick()
                           Assert.True(ui.Saw("Confirm Monitoring Will Be Stopped"))
                           Assert.False(ui.Saw("Performance Monitoring Stopped on Server"))
                           Assert.Contains("running since", Status(ui, window))
@@ -43,9 +43,9 @@ Public Class PerformanceTests
                           ui.WriteRecord("CUSTOMERS", "1", "Smith")
                           ui.WriteRecord("CUSTOMERS", "2", "Jones")
                           Dim window As Performance = OpenPerformance(ui)
-                          window.Button1.PerformClick()
+                          window.StartMonBtn.PerformClick()
                           ui.Answer("needs to be stopped to gather the Statistics", DialogResult.Yes)
-                          window.Button4.PerformClick()
+                          window.GatherResultsBtn.PerformClick()
                           Assert.True(ui.Saw("Gathering Stats Done"))
                           Assert.Equal("Monitoring Stopped", window.StatusLabel.Text)
                           For Each csv As String In {"BufferUpdateData.CSV", "GroupLatencyData.CSV", "GroupPerfData.CSV", "ObjectUpdateData.CSV"}
@@ -68,10 +68,10 @@ Public Class PerformanceTests
                           Assert.True(ui.Saw("User does not have permissions to use reptool"))
                           window.PerfButton.PerformClick()
                           Dim performanceWindow As Performance = ui.OpenForm(Of Performance)()
-                          Assert.False(performanceWindow.Button1.Enabled)
-                          Assert.False(performanceWindow.Button2.Enabled)
-                          Assert.False(performanceWindow.Button3.Enabled)
-                          Assert.False(performanceWindow.Button4.Enabled)
+                          Assert.False(performanceWindow.StartMonBtn.Enabled)
+                          Assert.False(performanceWindow.StopMonBtn.Enabled)
+                          Assert.False(performanceWindow.StatusArrayBtn.Enabled)
+                          Assert.False(performanceWindow.GatherResultsBtn.Enabled)
                       End Sub)
     End Sub
 End Class
