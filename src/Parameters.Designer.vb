@@ -45,7 +45,7 @@ Partial Class Parameters
         Me.RsSetStopBtn = New System.Windows.Forms.Button()
         Me.RepRunStatusLbl = New System.Windows.Forms.Label()
         Me.RepStopStatusLbl = New System.Windows.Forms.Label()
-        Me.SubStautsLbl = New System.Windows.Forms.Label()
+        Me.SubStatusLbl = New System.Windows.Forms.Label()
         Me.CommitButton = New System.Windows.Forms.Button()
         Me.SleepST = New System.Windows.Forms.TextBox()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -268,15 +268,15 @@ Partial Class Parameters
         Me.RepStopStatusLbl.TabIndex = 2
         Me.RepStopStatusLbl.Text = "Stop Not Set"
         '
-        'SubStautsLbl
+        'SubStatusLbl
         '
-        Me.SubStautsLbl.AutoSize = True
-        Me.SubStautsLbl.ForeColor = System.Drawing.Color.Red
-        Me.SubStautsLbl.Location = New System.Drawing.Point(418, 9)
-        Me.SubStautsLbl.Name = "SubStautsLbl"
-        Me.SubStautsLbl.Size = New System.Drawing.Size(115, 13)
-        Me.SubStautsLbl.TabIndex = 14
-        Me.SubStautsLbl.Text = "Sub Status Not Known"
+        Me.SubStatusLbl.AutoSize = True
+        Me.SubStatusLbl.ForeColor = System.Drawing.Color.Red
+        Me.SubStatusLbl.Location = New System.Drawing.Point(418, 9)
+        Me.SubStatusLbl.Name = "SubStatusLbl"
+        Me.SubStatusLbl.Size = New System.Drawing.Size(115, 13)
+        Me.SubStatusLbl.TabIndex = 14
+        Me.SubStatusLbl.Text = "Sub Status Not Known"
         '
         'CommitButton
         '
@@ -380,7 +380,7 @@ Partial Class Parameters
         Me.Controls.Add(Me.MailxLocation)
         Me.Controls.Add(Me.Label7)
         Me.Controls.Add(Me.CommitButton)
-        Me.Controls.Add(Me.SubStautsLbl)
+        Me.Controls.Add(Me.SubStatusLbl)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.EmailTo)
@@ -421,7 +421,7 @@ Partial Class Parameters
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents SubStautsLbl As System.Windows.Forms.Label
+    Friend WithEvents SubStatusLbl As System.Windows.Forms.Label
     Friend WithEvents RwRunStatusLbl As System.Windows.Forms.Label
     Friend WithEvents RwStopStatusLbl As System.Windows.Forms.Label
     Friend WithEvents RepRunStatusLbl As System.Windows.Forms.Label

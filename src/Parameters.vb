@@ -143,7 +143,7 @@ Public Class Parameters
         Dim Rwerrorlist As UniDynArray = Nothing
         Dim repmonlist As UniDynArray = Nothing
 
-        SubStautsLbl.Text = "Not a Subscribed File"
+        SubStatusLbl.Text = "Not a Subscribed File"
         If PubSubFile.Text <> "" Then
             ' Argument 0 is the file name. Argument 1 comes back as "1" when the file is
             ' subscribed.
@@ -172,10 +172,10 @@ Public Class Parameters
         TestRepToolBtn.Enabled = False
         If SubCallOkay = True Then
             If SubStatus = "1" Then
-                SubStautsLbl.Text = "Subscribed File"
+                SubStatusLbl.Text = "Subscribed File"
                 TestRepToolBtn.Enabled = True
             Else
-                SubStautsLbl.Text = "Not a Subscribed File"
+                SubStatusLbl.Text = "Not a Subscribed File"
             End If
         End If
 
@@ -342,7 +342,7 @@ Public Class Parameters
         ' These checks use the form's current fields, not the server record. The parameters are
         ' written first so the monitor reads the values just checked; a failed write stops the
         ' start.
-        If SubStautsLbl.Text = "Subscribed File" And FromMachine.Text <> "" And FromSender.Text <> "" And SleepST.Text <> "" And EmailTo.Text <> "" Then
+        If SubStatusLbl.Text = "Subscribed File" And FromMachine.Text <> "" And FromSender.Text <> "" And SleepST.Text <> "" And EmailTo.Text <> "" Then
             UpdateParamsOnServer()
             If WriteOkay = False Then
                 Exit Sub
@@ -375,7 +375,7 @@ Public Class Parameters
     End Sub
 
     Private Sub RwStartMonBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RwStartMonBtn.Click
-        If SubStautsLbl.Text = "Subscribed File" And FromMachine.Text <> "" And FromSender.Text <> "" And SleepRW.Text <> "" And EmailTo.Text <> "" Then
+        If SubStatusLbl.Text = "Subscribed File" And FromMachine.Text <> "" And FromSender.Text <> "" And SleepRW.Text <> "" And EmailTo.Text <> "" Then
             UpdateParamsOnServer()
             If WriteOkay = False Then
                 Exit Sub

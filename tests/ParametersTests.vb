@@ -63,10 +63,10 @@ Public Class ParametersTests
                           Dim window As Parameters = OpenParameters(ui)
                           window.PubSubFile.Text = "CUSTOMERS"
                           window.CommitButton.PerformClick()
-                          Assert.Equal("Subscribed File", window.SubStautsLbl.Text)
+                          Assert.Equal("Subscribed File", window.SubStatusLbl.Text)
                           window.PubSubFile.Text = "ORDERS"
                           window.CommitButton.PerformClick()
-                          Assert.Equal("Not a Subscribed File", window.SubStautsLbl.Text)
+                          Assert.Equal("Not a Subscribed File", window.SubStatusLbl.Text)
                       End Sub)
     End Sub
 
