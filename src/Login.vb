@@ -301,7 +301,7 @@ Public Class Login
         End If
     End Sub
     Private Sub Cleanup()
-        Dim Check_dele As Boolean
+        Dim EndOfList As Boolean
         Dim ROCKETBP_Rid As String
         Dim I As Integer
 
@@ -318,13 +318,13 @@ Public Class Login
         ProgressBar2.Visible = True
 
         'Loops through ROCKET.BP and deletes the reptool input and output records
-        Dim myCmd As UniSelectList = GlobalVars.MachineASession.CreateUniSelectList(2)
-        myCmd.Select(GlobalVars.RocketBPFile)
+        Dim RocketBPList As UniSelectList = GlobalVars.MachineASession.CreateUniSelectList(2)
+        RocketBPList.Select(GlobalVars.RocketBPFile)
 
-        Check_dele = myCmd.LastRecordRead
+        EndOfList = RocketBPList.LastRecordRead
         I = ProgressBar2.Value
-        Do Until Check_dele = True
-            ROCKETBP_Rid = myCmd.Next()
+        Do Until EndOfList = True
+            ROCKETBP_Rid = RocketBPList.Next()
             ' Length guards keep Substring from throwing on short record ids. Only ids starting
             ' with "reptool.input." (14 chars) or "reptool.output." (15 chars) are deleted;
             ' program records are kept.
@@ -351,7 +351,7 @@ Public Class Login
                     End Try
                 End If
             End If
-            Check_dele = myCmd.LastRecordRead
+            EndOfList = RocketBPList.LastRecordRead
             I = I + 1
             ' The number of records is unknown up front, so the maximum grows by 10 whenever the
             ' count reaches it. Value therefore never exceeds Maximum. For example, 55 records
@@ -365,7 +365,7 @@ Public Class Login
         ProgressLabel.Text = ""
         ProgressLabel.Refresh()
         ProgressBar2.Visible = False
-        myCmd = Nothing
+        RocketBPList = Nothing
 
     End Sub
 
@@ -753,7 +753,7 @@ Public Class Login
         End Try
         FileDynARRAY = Nothing
         If WriteOkay = True And Compile = True Then
-            Dim err As Boolean = True
+            Dim CompileOkay As Boolean = True
 
             ' A fresh command object is created for each compile, replacing the shared ECLcmd.
             ECLcmd = GlobalVars.MachineASession.CreateUniCommand
@@ -763,10 +763,10 @@ Public Class Login
                 ECLcmd.Execute()
             Catch ex As UniCommandException
                 MsgBox("BASIC ROCKET.BP " + ProgramFile + " failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
-                err = False
+                CompileOkay = False
             Catch ex As Exception
                 MsgBox("BASIC ROCKET.BP " + ProgramFile + " failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
-                err = False
+                CompileOkay = False
             End Try
 
             ' A failed compile does not always raise an exception, so the response text is also
@@ -775,18 +775,18 @@ Public Class Login
 
             If UniDataCheckBox.Checked Then
                 If InStr(1, Response, "compilation failed") Then
-                    err = False
+                    CompileOkay = False
                     MsgBox(Response, MsgBoxStyle.Critical)
                 End If
             Else
                 If InStr(1, Response, "No Object Code Produced") Then
-                    err = False
+                    CompileOkay = False
                     MsgBox(Response, MsgBoxStyle.Critical)
                 End If
             End If
 
-            If err = True Then
-                Dim err2 As Boolean = True
+            If CompileOkay = True Then
+                Dim CatalogOkay As Boolean = True
 
                 ' UniData catalogs DIRECT and UniVerse LOCAL. FORCE replaces an existing catalog
                 ' entry, so reinstalls and upgrades overwrite it.
@@ -799,10 +799,10 @@ Public Class Login
                     ECLcmd.Execute()
                 Catch ex As UniCommandException
                     MsgBox("CATALOG ROCKET.BP " + ProgramFile + " failed (UniCommandException)" + vbCrLf + "Error Number : " + ex.ErrorCode.ToString + vbCrLf + "Error Message : " + ex.Message, MsgBoxStyle.Critical)
-                    err2 = False
+                    CatalogOkay = False
                 Catch ex As Exception
                     MsgBox("CATALOG ROCKET.BP " + ProgramFile + " failed (Exception): " + ex.Message, MsgBoxStyle.Critical)
-                    err2 = False
+                    CatalogOkay = False
                 End Try
             End If
             ' LastServerError is checked after every compiled program, even when no exception was
